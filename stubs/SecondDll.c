@@ -18,7 +18,7 @@ static guint shown, timer;
 static gboolean paused;
 static Call play_area;
 
-/* Every call is run on the GTK thread, started by the first call; the caller waits for it. */
+/* Every call is run on the GTK thread, started by the first call; the caller waits until the X server has it. */
 static gpointer loop(gpointer unused)
 {
     gtk_init(NULL, NULL);
@@ -30,6 +30,7 @@ static gboolean run(gpointer data)
 {
     Call *c = data;
     c->fn(c);
+    gdk_flush();
     g_mutex_lock(&lock);
     c->done = TRUE;
     g_cond_broadcast(&cond);
